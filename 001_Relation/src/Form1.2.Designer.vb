@@ -1,0 +1,52 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents Endd As ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As OpenFileDialog
+    Friend WithEvents Titlepic As PictureBox
+    Friend WithEvents Setlbl As Label
+    Friend WithEvents Nm2 As Label
+    Friend WithEvents Nm4 As Label
+    Friend WithEvents Nm5 As Label
+    Friend WithEvents Nm7 As Label
+    Friend WithEvents Nm3 As Label
+    Friend WithEvents Nm6 As Label
+    Friend WithEvents Nm1 As Label
+    Friend WithEvents Nm12 As Label
+    Friend WithEvents Nm11 As Label
+    Friend WithEvents Nm9 As Label
+    Friend WithEvents Nm10 As Label
+    Friend WithEvents Nm8 As Label
+    Friend WithEvents Nm0 As Label
+    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents Startbtn As Button
+    Friend WithEvents Kailbl As Label
+    Friend WithEvents Helpmenu As ToolStripMenuItem
+    Friend WithEvents Giveupbtn As Button
+    Friend WithEvents Soundoff As PictureBox
+    Friend WithEvents Soundon As PictureBox
+    Friend WithEvents Dyomi As ToolStripMenuItem
+    Friend WithEvents Leveltg As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripSeparator
+    Friend WithEvents Level2j As ToolStripMenuItem
+    Friend WithEvents Level3j As ToolStripMenuItem
+    Friend WithEvents BarToolStripMenuItem As ToolStripSeparator
+    Friend WithEvents Level2w As ToolStripMenuItem
+    Friend WithEvents Level3w As ToolStripMenuItem
+    Friend WithEvents Fireman1 As PictureBox
+    Friend WithEvents Tbhaikei As PictureBox
+    Friend WithEvents Sman2 As PictureBox
+    Friend WithEvents Sman3 As PictureBox
+    Friend WithEvents Sman4 As PictureBox
+    Friend WithEvents Sman5 As PictureBox
+    Friend WithEvents Sman6 As PictureBox
+    Friend WithEvents Sman7 As PictureBox
+    Friend WithEvents Sman8 As PictureBox
+    Friend WithEvents Sman9 As PictureBox
+    Friend WithEvents Sman10 As PictureBox
+    Friend WithEvents Nm15 As Label
+    Friend WithEvents Nm14 As Label
+    Friend WithEvents Nm17 As Label
+    Friend WithEvents Nm16 As Label
+End Class

@@ -6,7 +6,7 @@ Partial Public Class Form1
         If snda = 1 Then Exit Sub
         ' Index 0 and nmsu are never taken as a pick here, so n3 must lie strictly between them.
         If n3 <= 0 Or n3 = nmsu Then Exit Sub
-        If snd = 1 Then My.Computer.Audio.Play("sound\cel.wav")
+        If snd = 1 Then My.Computer.Audio.Play("sound/cel.wav")
         ' retu picks the column: 1 owns labels 1-6, 2 owns 7-12 and 3 owns 13-18. Every label of
         ' that column is reset before the new pick is marked, so only one stays highlighted.
         If retu = 1 Then
@@ -317,7 +317,7 @@ Partial Public Class Form1
         Dim chk As Integer, i As Integer, j As Integer, x As Integer, bo As Integer, ip As Integer
         If clrm = 1 Then Exit Sub 'リストクリア直後
         If kaisu > 1 Then
-            If snd = 1 Then My.Computer.Audio.Play("sound\cel.wav")
+            If snd = 1 Then My.Computer.Audio.Play("sound/cel.wav")
         End If
         Dim mi As Integer, K2 As Integer
         ' All labels after the current column are hidden and their names cleared, so picking again

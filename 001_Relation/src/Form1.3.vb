@@ -4,7 +4,7 @@ Partial Public Class Form1
     Private Sub Make()
         Me.Cursor = Cursors.WaitCursor
         If snd = 1 Then
-            My.Computer.Audio.Play("sound\warp.wav")
+            My.Computer.Audio.Play("sound/warp.wav")
         End If
         mis = 0 : mdbk = 0 : n3 = 0     '初期化
         ' stage counts questions for the caption, and Randomize reseeds Rnd so each round differs.
@@ -369,5 +369,76 @@ Partial Public Class Form1
 
     Private Sub Helpmenu_MouseLeave(sender As Object, e As EventArgs) Handles Helpmenu.MouseLeave
         Setlbl.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Each level item sets Lv (中学歴史 1, Japanese history 2 and 3, world history 5 and 6), checks
+    ''' itself alone and builds a puzzle. In the input method only the level changes.
+    ''' </summary>
+    Private Sub Level_MouseDown(sender As Object, e As MouseEventArgs) Handles Leveltg.MouseDown, Level2j.MouseDown, Level3j.MouseDown, Level2w.MouseDown, Level3w.MouseDown
+        Dim lvmenu() As ToolStripMenuItem = {Leveltg, Level2j, Level3j, Nothing, Level2w, Level3w}
+        For i = 0 To 5
+            If lvmenu(i) Is sender Then Lv = i + 1
+            If lvmenu(i) IsNot Nothing Then lvmenu(i).Checked = (lvmenu(i) Is sender)
+        Next
+        If sdhoho = 0 Then Make()
+    End Sub
+
+    Private Sub Hajimebtn_MouseDown(sender As Object, e As MouseEventArgs) Handles Hajimebtn.MouseDown
+        Dim i, ng As Integer
+        ' A column is right when its pick shows the chain name Make put in that column.
+        For i = 1 To kaisu
+            If NmLabel(Hn(i)).Text <> SN(i).Replace("'", "") Then ng += 1
+        Next
+        If ng = 0 Then
+            seikai += 1
+            TextBox1.Text = "正解です！"
+            Owari()
+            ' Every second right answer shows the next hidden picture.
+            If seikai Mod 2 = 0 Then
+                Dim pics() As PictureBox = {Sman2, Sman3, Sman4, Sman5, Sman6, Sman7, Fireman1}
+                pics((seikai \ 2 - 1) Mod 7).Visible = True
+                pics((seikai \ 2 - 1) Mod 7).BringToFront()
+            End If
+            Exit Sub
+        End If
+        mis += 1
+        ' The round promised kaisu misses; one more ends it as giving up does.
+        If mis > kaisu Then
+            TextBox1.Text = "ミスが" & kaisu.ToString & "回をこえました。" & vbCrLf & "正解を表示します。"
+            Owari()
+        Else
+            TextBox1.Text = ng.ToString & "列がちがいます。" & vbCrLf & "あと" & (kaisu - mis).ToString & "回ミスできます。"
+        End If
+    End Sub
+
+    Private Sub Giveupbtn_MouseDown(sender As Object, e As MouseEventArgs) Handles Giveupbtn.MouseDown
+        TextBox1.Text = "正解を表示します。"
+        Owari()
+    End Sub
+
+    ''' <summary>
+    ''' Ends the round: the right name of each column becomes its pick through Shyoji3, which frames
+    ''' it, lists the chain and draws the lines. snda = 1 then stops picking, and the next round is
+    ''' offered.
+    ''' </summary>
+    Private Sub Owari()
+        Dim i, j As Integer
+        For i = 1 To kaisu
+            retu = i
+            For j = 6 * i - 5 To 6 * i
+                If NmLabel(j).Text = SN(i).Replace("'", "") Then Shyoji3(j)
+            Next
+        Next
+        snda = 1
+        Hajimebtn.Visible = False
+        Giveupbtn.Visible = False
+        If sdhoho = 0 Then
+            Startbtn.Visible = True
+        Else
+            TextBox2.Visible = True
+            Button1.Visible = True
+            Button2.Visible = True
+        End If
     End Sub
 End Class

@@ -6,10 +6,124 @@ Partial Public Class Form1
     ''' Each era item sets the year range hjmnen–owrnen and unchecks the other nine items by hand
     ''' before rebuilding with Make().
     ''' </summary>
+    Private Sub Centry0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry0.Click
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        hjmnen = -10000
+        owrnen = 3000
+        Centry0.Checked = True
+        Centry1.Checked = False
+        Centry2.Checked = False
+        Centry3.Checked = False
+        Centry4.Checked = False
+        Centry5.Checked = False
+        Centry6.Checked = False
+        Centry7.Checked = False
+        Centry8.Checked = False
+        Centry9.Checked = False
+        Make()
+    End Sub
+
+    Private Sub Centry1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry1.Click
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        hjmnen = -10000
+        owrnen = 800
+        Centry0.Checked = False
+        Centry1.Checked = True
+        Centry2.Checked = False
+        Centry3.Checked = False
+        Centry4.Checked = False
+        Centry5.Checked = False
+        Centry6.Checked = False
+        Centry7.Checked = False
+        Centry8.Checked = False
+        Centry9.Checked = False
+        Make()
+    End Sub
+
+    Private Sub Centry2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry2.Click
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        hjmnen = 801
+        owrnen = 1000
+        Centry0.Checked = False
+        Centry1.Checked = False
+        Centry2.Checked = True
+        Centry3.Checked = False
+        Centry4.Checked = False
+        Centry5.Checked = False
+        Centry6.Checked = False
+        Centry7.Checked = False
+        Centry8.Checked = False
+        Centry9.Checked = False
+        Make()
+    End Sub
+
+    Private Sub Centry3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry3.Click
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        hjmnen = 1001
+        owrnen = 1200
+        Centry0.Checked = False
+        Centry1.Checked = False
+        Centry2.Checked = False
+        Centry3.Checked = True
+        Centry4.Checked = False
+        Centry5.Checked = False
+        Centry6.Checked = False
+        Centry7.Checked = False
+        Centry8.Checked = False
+        Centry9.Checked = False
+        Make()
+    End Sub
+
+    Private Sub Centry4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry4.Click
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        hjmnen = 1201
+        owrnen = 1400
+        Centry0.Checked = False
+        Centry1.Checked = False
+        Centry2.Checked = False
+        Centry3.Checked = False
+        Centry4.Checked = True
+        Centry5.Checked = False
+        Centry6.Checked = False
+        Centry7.Checked = False
+        Centry8.Checked = False
+        Centry9.Checked = False
+        Make()
+    End Sub
+
+    Private Sub Centry5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry5.Click
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        hjmnen = 1401
+        owrnen = 1600
+        Centry0.Checked = False
+        Centry1.Checked = False
+        Centry2.Checked = False
+        Centry3.Checked = False
+        Centry4.Checked = False
+        Centry5.Checked = True
+        Centry6.Checked = False
+        Centry7.Checked = False
+        Centry8.Checked = False
+        Centry9.Checked = False
+        Make()
+    End Sub
+
     Private Sub Centry6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry6.Click
 
         If snd = 1 Then
-            My.Computer.Audio.Play("sound\cel.wav")
+            My.Computer.Audio.Play("sound/cel.wav")
         End If
         hjmnen = 1601
         owrnen = 1700
@@ -28,7 +142,7 @@ Partial Public Class Form1
 
     Private Sub Centry7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry7.Click
         If snd = 1 Then
-            My.Computer.Audio.Play("sound\cel.wav")
+            My.Computer.Audio.Play("sound/cel.wav")
         End If
         hjmnen = 1701
         owrnen = 1800
@@ -47,7 +161,7 @@ Partial Public Class Form1
 
     Private Sub Centry8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry8.Click
         If snd = 1 Then
-            My.Computer.Audio.Play("sound\cel.wav")
+            My.Computer.Audio.Play("sound/cel.wav")
         End If
         hjmnen = 1801
         owrnen = 1900
@@ -66,7 +180,7 @@ Partial Public Class Form1
 
     Private Sub Centry9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry9.Click
         If snd = 1 Then
-            My.Computer.Audio.Play("sound\cel.wav")
+            My.Computer.Audio.Play("sound/cel.wav")
         End If
         hjmnen = 1901
         ' The last era has an open-ended upper bound of 3000.
@@ -170,7 +284,7 @@ nochange:
         End If
         Me.Cursor = Cursors.WaitCursor
         If snd = 1 Then
-            My.Computer.Audio.Play("sound\warp.wav")
+            My.Computer.Audio.Play("sound/warp.wav")
         End If
         mis = 0
         mdbk = 0

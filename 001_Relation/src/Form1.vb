@@ -18,6 +18,7 @@ Partial Public Class Form1
     Public mdbk As Integer
     Public hint As Integer = 0
     Public sdhoho As Integer = 0
+    Public seikai As Integer
 
     <System.STAThread()>
     Shared Sub Main()
@@ -37,7 +38,9 @@ Partial Public Class Form1
                 Exit Sub
             End If
             Application.EnableVisualStyles()
-            Application.SetCompatibleTextRenderingDefault(False)
+            ' Mono draws the text of the bordered, auto-sized name labels only with compatible text
+            ' rendering.
+            Application.SetCompatibleTextRenderingDefault(True)
             Application.Run(New Form1())
         Finally
             ' ReleaseMutex is only legal for the owning thread, so release only when the wait
@@ -402,5 +405,29 @@ Partial Public Class Form1
 
     End Sub
 
+
+    ''' <summary>
+    ''' The label under the pointer shows its whole name in black; Mmodosu first puts back the one
+    ''' entered before, mdbk.
+    ''' </summary>
+    Private Sub Nm_MouseEnter(sender As Object, e As EventArgs) Handles Nm0.MouseEnter, Nm1.MouseEnter, Nm2.MouseEnter, Nm3.MouseEnter, Nm4.MouseEnter, Nm5.MouseEnter, Nm6.MouseEnter, Nm7.MouseEnter, Nm8.MouseEnter, Nm9.MouseEnter, Nm10.MouseEnter, Nm11.MouseEnter, Nm12.MouseEnter, Nm13.MouseEnter, Nm14.MouseEnter, Nm15.MouseEnter, Nm16.MouseEnter, Nm17.MouseEnter, Nm18.MouseEnter, Nm19.MouseEnter
+        Mmodosu()
+        mdbk = Array.IndexOf(NmLabel, sender)
+        NmLabel(mdbk).AutoSize = True
+        NmLabel(mdbk).ForeColor = Color.Black
+    End Sub
+
+    ' The two speaker icons lie on each other: Soundon shows while the sound is on.
+    Private Sub Soundon_MouseDown(sender As Object, e As MouseEventArgs) Handles Soundon.MouseDown
+        snd = 0
+        Soundon.Visible = False
+        Soundoff.Visible = True
+    End Sub
+
+    Private Sub Soundoff_MouseDown(sender As Object, e As MouseEventArgs) Handles Soundoff.MouseDown
+        snd = 1
+        Soundoff.Visible = False
+        Soundon.Visible = True
+    End Sub
 
 End Class

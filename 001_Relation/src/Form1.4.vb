@@ -358,6 +358,8 @@ nochange:
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
+        ' kakn is reused below for the drawn link, so the number of matching names is kept apart.
+        Dim N2kazu As Integer = kakn
 
         ' Up to 100 attempts, each drawing a new random start; if none completes the chain, i
         ' stays 1 and the error below is shown.
@@ -380,7 +382,7 @@ nochange:
                 Next
 
             Next
-            kn = Int(Rnd() * kakn) + 1
+            kn = Int(Rnd() * N2kazu) + 1
             i = 0
             Type(0) = N2(kn)
             SN(0) = Type(0)

@@ -835,6 +835,10 @@ Public Class Form1
 
         If gyo >= 0 Then
 
+            ' Ending the edit and the changes below raise this event again; with gyo at -1 those
+            ' calls pass, so the handler does not run inside itself.
+            Dim g As Integer = gyo
+            gyo = -1
             DataGridView1.EndEdit()
 
             ' Column 2 holds the reading, converted to katakana whatever kana was typed.
@@ -852,6 +856,7 @@ Public Class Form1
             Dtsave.Enabled = True
             bcf = 1
             Backc.Enabled = True
+            gyo = g
 
         End If
 
@@ -877,6 +882,11 @@ Public Class Form1
 
     End Sub
 
+    ' Mono raises no CellClick for a header, only ColumnHeaderMouseClick.
+    Private Sub DataGridView1_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.ColumnHeaderMouseClick
+        DataGridView1_Click(sender, New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
+    End Sub
+
     Private Sub DataGridView1_Click(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
 
         Setlbl.Visible = True
@@ -887,8 +897,9 @@ Public Class Form1
         ListBox3.Visible = False
         Delbtn.Visible = False
 
-        retu = DataGridView1.SelectedCells(0).ColumnIndex
-        gyo = DataGridView1.SelectedCells(0).RowIndex
+        ' The clicked cell comes from the event: Mono raises CellClick before it moves the selection.
+        retu = e.ColumnIndex
+        gyo = e.RowIndex
 
         ' A header click sorts the grid, so the table is flagged 2 to enable saving the new order.
         If e.RowIndex < 0 Then

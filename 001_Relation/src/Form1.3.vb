@@ -3,6 +3,8 @@ Partial Public Class Form1
 
     Private Sub Make()
         Me.Cursor = Cursors.WaitCursor
+        ' The sound paths take a forward slash: Mono's player looks the file up before any backslash
+        ' is mapped, and Windows reads either.
         If snd = 1 Then
             My.Computer.Audio.Play("sound/warp.wav")
         End If
@@ -397,8 +399,9 @@ Partial Public Class Form1
             ' Every second right answer shows the next hidden picture.
             If seikai Mod 2 = 0 Then
                 Dim pics() As PictureBox = {Sman2, Sman3, Sman4, Sman5, Sman6, Sman7, Fireman1}
-                pics((seikai \ 2 - 1) Mod 7).Visible = True
-                pics((seikai \ 2 - 1) Mod 7).BringToFront()
+                Dim pic As PictureBox = pics((seikai \ 2 - 1) Mod 7)
+                pic.Visible = True
+                pic.BringToFront()
             End If
             Exit Sub
         End If

@@ -271,12 +271,16 @@ Public Class QuizTests
     End Sub
 
     <Fact>
-    Public Sub PointingAtTheRulesShowsThemAndExitCloses()
+    Public Sub PointingAtTheRulesShowsThem()
         Run(f, "Helpmenu_MouseEnter", Nothing, Nothing)
         Assert.True(f.Setlbl.Visible)
         Assert.Contains("２回正解する毎に", f.Setlbl.Text)
         Run(f, "Helpmenu_MouseLeave", Nothing, Nothing)
         Assert.False(f.Setlbl.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ExitCloses()
         Run(f, "Endd_Click", Nothing, Nothing)
         Assert.True(f.IsDisposed)
     End Sub

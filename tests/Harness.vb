@@ -14,7 +14,8 @@ Public Module Harness
     ''' Copies sdbdata and sound from the project's root into a new folder and works there, as the
     ''' README starts the programs.
     ''' </summary>
-    Public Function WorkInDataCopy() As String
+    Public Sub WorkInDataCopy()
+        If lastCopy IsNot Nothing Then IO.Directory.Delete(lastCopy, True)
         Dim root As String = AppContext.BaseDirectory
         Do Until IO.Directory.Exists(IO.Path.Combine(root, "sdbdata"))
             root = IO.Path.GetDirectoryName(root.TrimEnd(IO.Path.DirectorySeparatorChar))
@@ -27,8 +28,11 @@ Public Module Harness
             Next
         Next
         Environment.CurrentDirectory = work
-        Return work
-    End Function
+        lastCopy = work
+    End Sub
+
+    ' The copy the test before worked in, dropped when the next test makes its own.
+    Private lastCopy As String
 
     ''' <summary>
     ''' Calls a member of the form by name, private handlers included.

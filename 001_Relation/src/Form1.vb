@@ -407,14 +407,14 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' The label under the pointer shows its whole name in black; Mmodosu first puts back the one
-    ''' entered before, mdbk.
+    ''' The label under the pointer shows its whole name, in black where its ground is white; Mmodosu
+    ''' first puts back the one entered before, mdbk.
     ''' </summary>
     Private Sub Nm_MouseEnter(sender As Object, e As EventArgs) Handles Nm0.MouseEnter, Nm1.MouseEnter, Nm2.MouseEnter, Nm3.MouseEnter, Nm4.MouseEnter, Nm5.MouseEnter, Nm6.MouseEnter, Nm7.MouseEnter, Nm8.MouseEnter, Nm9.MouseEnter, Nm10.MouseEnter, Nm11.MouseEnter, Nm12.MouseEnter, Nm13.MouseEnter, Nm14.MouseEnter, Nm15.MouseEnter, Nm16.MouseEnter, Nm17.MouseEnter, Nm18.MouseEnter, Nm19.MouseEnter
         Mmodosu()
         mdbk = Array.IndexOf(NmLabel, sender)
         NmLabel(mdbk).AutoSize = True
-        NmLabel(mdbk).ForeColor = Color.Black
+        If NmLabel(mdbk).BackColor = Color.White Then NmLabel(mdbk).ForeColor = Color.Black
     End Sub
 
     ' The two speaker icons lie on each other: Soundon shows while the sound is on.

@@ -241,6 +241,7 @@ Public Class QuizTests
         Assert.True(Nm(clipped).Width > 95)
         Run(f, "Nm_MouseEnter", Nm(0), Nothing)
         Assert.Equal(0, f.mdbk)
+        Assert.Equal(Color.White, Nm(0).ForeColor)
         Assert.False(Nm(clipped).AutoSize)
         Assert.Equal(95, Nm(clipped).Width)
     End Sub

@@ -168,9 +168,11 @@ Partial Public Class Form1
     End Sub
     Private Sub Sendraw()
         Dim x1, y1, x2, y2, x3, y3 As Integer
-        ' A fresh bitmap is drawn on each call, so lines from an earlier route never remain.
+        ' A fresh bitmap is drawn on each call, so lines from an earlier route never remain, and the
+        ' one before is released.
         Dim bmp As New Bitmap(PictureBox1.Width, PictureBox1.Height) '新しいビットマップ
         Dim g As Graphics = Graphics.FromImage(bmp) 'ビットマップのGraphicsオブジェクト
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
         ' Assigning the Double from / to an Integer rounds half to even. A width of 75 gives 37.5,
         ' stored as 38, and 73 gives 36.5, stored as 36.
@@ -398,7 +400,7 @@ Partial Public Class Form1
                 Next
             Next
         Next
-        Shyoji2(Trnm(n))
+        Shyoji2(n)
         Dim res As String
         Startlbl.Text = ""
         If kaisu = 2 Then Startlbl.Text &= " " & vbCrLf

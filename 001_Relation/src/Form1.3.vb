@@ -42,7 +42,7 @@ Partial Public Class Form1
             For t = 0 To nmsu
                 NmLabel(t).Text = "" : NmLabel(t).AutoSize = True : ans(t) = ""
             Next
-            For z = 1 To 30     '変数初期化
+            For z = 1 To 200     '変数初期化
                 For t = 1 To 3 : ct(t, z) = "" : Next
             Next
             For t = 1 To 2000
@@ -68,7 +68,7 @@ Partial Public Class Form1
                             ' At level 1 only rows whose column 3 contains "0" are accepted, both
                             ' here and for the decoys. Higher levels take any row that mentions
                             ' the name in columns 6..20.
-                            If (Lv = 1 And idx >= 0) Or Lv > 1 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy : ct(1, wari) = Yk(1, rd3(wari), ge(wari))
+                            If ((Lv = 1 And idx >= 0) Or Lv > 1) And wari < 200 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy : ct(1, wari) = Yk(1, rd3(wari), ge(wari))
                         End If
                     Next
                 Next
@@ -89,7 +89,7 @@ Partial Public Class Form1
                     For col = 6 To 20
                         If Yk(col, gy, hy).IndexOf(SN(1)) >= 0 Then
                             idx = Yk(3, gy, hy).IndexOf("0")
-                            If (Lv = 1 And idx >= 0) Or Lv > 1 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy : ct(2, wari) = Yk(1, rd3(wari), ge(wari))
+                            If ((Lv = 1 And idx >= 0) Or Lv > 1) And wari < 200 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy : ct(2, wari) = Yk(1, rd3(wari), ge(wari))
                         End If
                     Next
                 Next
@@ -118,7 +118,7 @@ Partial Public Class Form1
                     For col = 6 To 20
                         If Yk(col, gy, hy).IndexOf(SN(2)) >= 0 Then
                             idx = Yk(3, gy, hy).IndexOf("0")
-                            If (Lv = 1 And idx >= 0) Or Lv > 1 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy : ct(3, wari) = Yk(1, rd3(wari), ge(wari))
+                            If ((Lv = 1 And idx >= 0) Or Lv > 1) And wari < 200 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy : ct(3, wari) = Yk(1, rd3(wari), ge(wari))
                         End If
                     Next
                 Next
@@ -150,7 +150,7 @@ Partial Public Class Form1
                         For col = 6 To 20
                             If Yk(col, gy, hy).IndexOf(SN(3)) >= 0 Then
                                 idx = Yk(3, gy, hy).IndexOf("0")
-                                If (Lv = 1 And idx >= 0) Or Lv > 1 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy
+                                If ((Lv = 1 And idx >= 0) Or Lv > 1) And wari < 200 Then wari += 1 : ge(wari) = hy : rd3(wari) = gy
                             End If
                         Next
                     Next
@@ -204,9 +204,9 @@ Partial Public Class Form1
                                 For wari2 = 0 To nmsu
                                     If ans(wari2) = Yk(1, rw, tb) Then dup = 1
                                 Next
-                                For lp = 1 To 30
-                                    ' ct holds every name that links to the previous chain
-                                    ' element. Excluding them keeps a decoy from also being a
+                                For lp = 1 To 200
+                                    ' ct holds every name, up to 200, that links to the previous
+                                    ' chain element. Excluding them keeps a decoy from also being a
                                     ' valid link, which would make the column have two right
                                     ' answers.
                                     If ct(z2, lp) = Yk(1, rw, tb) Then dup = 1

@@ -376,7 +376,7 @@ nochange:
                 NmLabel(j).AutoSize = True
                 Type(j) = ""
             Next
-            For k = 1 To 30
+            For k = 1 To 200
                 For j = 1 To 3
                     LLL(j, k) = "" ' SOKO
                 Next
@@ -392,10 +392,11 @@ nochange:
                 For j = 1 To gyosu(ii)
                     For j2 = 6 To 20
                         ' A row is counted once per matching field among 6–20, so rows linked
-                        ' through several fields are more likely to be drawn.
+                        ' through several fields are more likely to be drawn. At most 200 are
+                        ' kept, the size of jg, jn and LLL.
                         If Yk(j2, j, ii).IndexOf(SN(0)) >= 0 Then
                             K2 = Yk(3, j, ii).IndexOf("0")
-                            If (Lv = 1 And K2 >= 0) Or Lv > 1 Then
+                            If ((Lv = 1 And K2 >= 0) Or Lv > 1) And nokori < 200 Then
                                 nokori = nokori + 1
                                 jg(nokori) = ii
                                 jn(nokori) = j
@@ -432,7 +433,7 @@ nochange:
                         For j2 = 6 To 20
                             If Yk(j2, j, jt).IndexOf(SN(1)) >= 0 Then
                                 Kt = Yk(3, j, jt).IndexOf("0")
-                                If (Lv = 1 And Kt >= 0) Or Lv > 1 Then
+                                If ((Lv = 1 And Kt >= 0) Or Lv > 1) And nokori < 200 Then
                                     nokori = nokori + 1
                                     jg(nokori) = jt
                                     jn(nokori) = j
@@ -491,7 +492,7 @@ nochange:
 
                             If Yk(j2, j, jt).IndexOf(SN(2)) >= 0 Then
                                 Kt = Yk(3, j, jt).IndexOf("0")
-                                If (Lv = 1 And Kt >= 0) Or Lv > 1 Then
+                                If ((Lv = 1 And Kt >= 0) Or Lv > 1) And nokori < 200 Then
                                     nokori = nokori + 1
                                     jg(nokori) = jt
                                     jn(nokori) = j
@@ -552,7 +553,7 @@ nochange:
                             For j2 = 6 To 20
                                 If Yk(j2, j, jt).IndexOf(SN(3)) >= 0 Then
                                     Kt = Yk(3, j, jt).IndexOf("0")
-                                    If (Lv = 1 And Kt >= 0) Or Lv > 1 Then
+                                    If ((Lv = 1 And Kt >= 0) Or Lv > 1) And nokori < 200 Then
                                         nokori = nokori + 1
                                         jg(nokori) = jt
                                         jn(nokori) = j
@@ -653,9 +654,9 @@ nochange:
                                     Next
 
                                     ' A distractor must not also be one of this column's valid
-                                    ' links from the previous item. Only the first 30 entries of
-                                    ' LLL are compared.
-                                    For jt = 1 To 30
+                                    ' links from the previous item. Every entry of LLL, up to 200,
+                                    ' is compared.
+                                    For jt = 1 To 200
                                         If LLL(RRR, jt) = Yk(1, nokori, sik) Then
                                             same = 1
                                         End If

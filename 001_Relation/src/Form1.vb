@@ -70,7 +70,7 @@ Partial Public Class Form1
     ''' gyosu(jan) is the number of data rows in table jan. snen(row, jan) is that row's era turned
     ''' into a year.
     ''' </summary>
-    Public Hn(5), gyosu(6), snen(2000, 6), iro(20), mjwd(20) As Integer
+    Public Hn(5), gyosu(6), snen(2001, 6), iro(20), mjwd(20) As Integer
     Public flname As String
 
     Private NmLabel() As Label

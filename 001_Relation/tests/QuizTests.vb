@@ -47,6 +47,30 @@ Public Class QuizTests
         Run(f, "Level_MouseDown", item, Nothing)
     End Sub
 
+    ' Tables 1 and 3 hold S, n names that each mention S and every one of the n, and 15 names that
+    ' mention nothing, all from 1500, read as Form1_Load reads a table.
+    Private Sub Linked(n As Integer)
+        Dim names = Enumerable.Range(1, n).Select(Function(i) "N" & i.ToString("000")).ToList()
+        Dim row = Function(name As String, note As String) "X," & name & ",-,人物,1500,-," & note & String.Concat(Enumerable.Repeat(",-", 14))
+        Dim rows = {String.Join(",", Enumerable.Repeat("h", 21)), row("S", "-")}.Concat(names.Select(Function(m) row(m, "S" & String.Concat(names)))).Concat(
+            Enumerable.Range(1, 15).Select(Function(i) row("D" & i.ToString("00"), "-")))
+        For Each t In {1, 3}
+            f.flname = IO.Path.GetFullPath("linked" & t & ".csv")
+            IO.File.WriteAllLines(f.flname, rows)
+            f.jan = t
+            Run(f, "Yomi")
+        Next
+    End Sub
+
+    ' No name but the right one in a column mentions the chain's name before it.
+    Private Sub NoSecondRightAnswer()
+        For c = 1 To f.kaisu
+            For i = 6 * c - 5 To 6 * c
+                If Nm(i).Visible AndAlso Nm(i).Text <> f.SN(c) Then Assert.False(Mentions(Find(Nm(i).Text), f.SN(c - 1)), Nm(i).Text)
+            Next
+        Next
+    End Sub
+
     <Fact>
     Public Sub LoadReadsTheFiveTables()
         Assert.Equal({0, 64, 27, 74, 25, 9}, f.gyosu.Take(6).ToArray())
@@ -200,6 +224,25 @@ Public Class QuizTests
         f.TextBox2.Text = "田沼意次"
         Assert.Contains("作成できません。", Answer(DialogResult.OK, Sub() Run(f, "Button1_MouseDown", Nothing, Nothing)))
         Assert.Equal("名前またはレベルを変更して下さい。", f.TextBox1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ANameThatManyRowsMentionIsNoDecoyAndStillBuilds()
+        ' 60 names in two tables make 120 links to each.
+        Linked(60)
+        Level(f.Level2j)
+        NoSecondRightAnswer()
+        Run(f, "Hoho2_MouseDown", Nothing, Nothing)
+        f.TextBox2.Text = "S"
+        Run(f, "Button1_MouseDown", Nothing, Nothing)
+        Assert.Equal("S", f.SN(0))
+        NoSecondRightAnswer()
+        ' 120 names make 240 links, more than are kept.
+        Linked(120)
+        Run(f, "Button1_MouseDown", Nothing, Nothing)
+        Assert.Equal("S", f.SN(0))
+        Run(f, "Hoho1_MouseDown", Nothing, Nothing)
+        Assert.True(f.Giveupbtn.Visible)
     End Sub
 
     <Fact>

@@ -593,7 +593,7 @@ Public Class Form1
         gyo = -1
         Me.Cursor = Cursors.WaitCursor
         DataGridView1.EndEdit()
-        ' The dirty flag is cleared before writing.
+        ' The dirty flag is cleared before writing, and set again if the save fails.
         svf(jan) = 0
         Dtsave.Enabled = False
         ListBox1.Visible = False
@@ -676,6 +676,8 @@ Public Class Form1
 
             MessageBox.Show("入力ミスがあります。", "保存エラー",
                             MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            svf(jan) = 1
+            Dtsave.Enabled = True
 
             Exit Sub
 
@@ -1070,8 +1072,12 @@ Public Class Form1
 
         p = ListBox1.SelectedIndex
 
-        ' "-" is cleared first so it does not end up inside the new date text.
+        ' "-" is cleared first so it does not end up inside the new date text. gyo at -1 keeps the
+        ' value-changed handler from setting the emptied cell back to "-".
+        Dim g As Integer = gyo
+        gyo = -1
         If DataGridView1.CurrentCell.Value = "-" Then DataGridView1.CurrentCell.Value = ""
+        gyo = g
 
         ' Existing suffixes and the BC prefix are stripped first so repeated picks don't stack.
         ' For example, "BC300ころ" then the 世紀 item gives "300世紀".

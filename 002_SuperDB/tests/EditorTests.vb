@@ -102,8 +102,11 @@ Public Class EditorTests
         Assert.Equal("600ころ", grid(4, 1).Value)
         Pick(f.ListBox1, 11, "ListBox1_Click")
         Assert.Equal("BC600世紀初", grid(4, 1).Value)
-        ClickCell(5, 1)
+        ClickCell(5, 0)
         Assert.Equal(14, f.ListBox1.Items.Count)
+        ' An empty date, "-", takes the suffix alone.
+        Pick(f.ListBox1, 1, "ListBox1_Click")
+        Assert.Equal("世紀", grid(5, 0).Value)
         ' The countries are offered for a world person's birthplace only.
         ClickCell(6, 1)
         Assert.False(f.ListBox3.Visible)
@@ -154,6 +157,12 @@ Public Class EditorTests
         Type("チャーチル")
         ClickCell(9, 27)
         Type("第二次世界大戦でイギリスを率いる,首相")
+        ' A save that fails leaves the edits marked as unsaved.
+        IO.File.Delete("sdbdata/perdataw.csv")
+        IO.Directory.CreateDirectory("sdbdata/perdataw.csv")
+        Assert.Contains("入力ミスがあります。", Answer(DialogResult.OK, Sub() Run(f, "Dtsave_Click", Nothing, Nothing)))
+        Assert.True(f.Dtsave.Enabled And f.svf(2) > 0)
+        IO.Directory.Delete("sdbdata/perdataw.csv")
         Run(f, "Dtsave_Click", Nothing, Nothing)
         Assert.False(f.Dtsave.Enabled)
         Assert.Equal("B28,チャーチル,-,人物,-,-,-,-,-,第二次世界大戦でイギリスを率いる，首相" & String.Concat(Enumerable.Repeat(",-", 11)), Csv("perdataw")(28))

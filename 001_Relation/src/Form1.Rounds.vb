@@ -27,16 +27,16 @@ Partial Public Class Form1
         ' kaisu is both the number of middle columns and the number of mistakes allowed.
         Dim tt As Integer = 0 : If Lv = 1 Or Lv = 3 Or Lv = 6 Then kaisu = 2 Else kaisu = 3
         ' Each column shows 4 or 5 names. Levels 1, 4 and 7 always show 4.
-        cs(1) = CInt(Int(Rnd() * 2) + 4) : cs(2) = CInt(Int(Rnd() * 2) + 4) : cs(3) = CInt(Int(Rnd() * 2) + 4)
+        cs(1) = Int(Rnd() * 2) + 4 : cs(2) = Int(Rnd() * 2) + 4 : cs(3) = Int(Rnd() * 2) + 4
         If Lv = 1 Or Lv = 4 Or Lv = 7 Then cs(1) = 4 : cs(2) = 4 : cs(3) = 4
         For t2 = 1 To 500
             tt = 1
             ' Levels 1..4 draw from tables 1 and 3, and higher levels from tables 2 and 4. From
             ' level 6, half the rounds use table 5 instead.
             If Lv <= 4 Then
-                rd2(0) = CInt(Int(Rnd() * 2) * 2 + 1)
+                rd2(0) = Int(Rnd() * 2) * 2 + 1
             Else
-                rd2(0) = CInt(Int(Rnd() * 2) * 2 + 2)
+                rd2(0) = Int(Rnd() * 2) * 2 + 2
             End If
             If (Lv > 5) And (Int(Rnd() * 2) = 0) Then rd2(0) = 5
             For t = 0 To nmsu
@@ -48,11 +48,11 @@ Partial Public Class Form1
             For t = 1 To 2000
                 If Lv = 1 Then
                     For z = 1 To 2000
-                        rd(0) = CInt(Int(Rnd() * gyosu(rd2(0))) + 1)
+                        rd(0) = Int(Rnd() * gyosu(rd2(0))) + 1
                         If Yk(3, rd(0), rd2(0)).IndexOf("0") >= 0 Then Exit For
                     Next
                 Else
-                    rd(0) = CInt(Int(Rnd() * gyosu(rd2(0))) + 1)   '解答
+                    rd(0) = Int(Rnd() * gyosu(rd2(0))) + 1   '解答
                 End If
                 If (snen(rd(0), rd2(0)) >= hjmnen) And (snen(rd(0), rd2(0)) <= owrnen) Then tt = 0 : Exit For
             Next
@@ -78,7 +78,7 @@ Partial Public Class Form1
             If wari < 1 Then tt = 1 : Continue For
             ' Above level 4, a link drawn from table 1 or 3 is rejected. The attempt is then
             ' retried with a new start.
-            sel = CInt(Int(Rnd() * wari) + 1) : If Lv > 4 AndAlso (ge(sel) = 1 Or ge(sel) = 3) Then tt = 1
+            sel = Int(Rnd() * wari) + 1 : If Lv > 4 AndAlso (ge(sel) = 1 Or ge(sel) = 3) Then tt = 1
             ans(1) = Yk(1, rd3(sel), ge(sel)) : gxc(1, 1) = ge(sel) : rd(1) = rd3(sel) : rd2(1) = ge(sel)
             If tt = 1 Then Continue For
             SN(1) = ans(1)
@@ -98,7 +98,7 @@ Partial Public Class Form1
             ' Redraw until the pick is not already in the chain. If all 3000 picks collide, tt
             ' stays 1 and the whole attempt restarts.
             For z = 1 To 3000
-                tt = 1 : sel = CInt(Int(Rnd() * wari) + 1) : wari2 = 0
+                tt = 1 : sel = Int(Rnd() * wari) + 1 : wari2 = 0
                 For z2 = 0 To 18
                     If (ans(z2) = Yk(1, rd3(sel), ge(sel))) Then wari2 = 1
                 Next
@@ -125,7 +125,7 @@ Partial Public Class Form1
             Next
             If wari < 1 Then tt = 1 : Continue For
             For z = 1 To 3000
-                tt = 1 : sel = CInt(Int(Rnd() * wari) + 1) : wari2 = 0
+                tt = 1 : sel = Int(Rnd() * wari) + 1 : wari2 = 0
                 For z2 = 0 To 18
                     If (ans(z2) = Yk(1, rd3(sel), ge(sel))) Then wari2 = 1
                 Next
@@ -159,7 +159,7 @@ Partial Public Class Form1
                 ' tt is preset to 1 so that a run of only duplicates counts as a failed attempt.
                 tt = 1
                 For z = 1 To 3000
-                    sel = CInt(Int(Rnd() * wari) + 1) : wari2 = 0
+                    sel = Int(Rnd() * wari) + 1 : wari2 = 0
                     For z2 = 0 To 18
                         If (ans(z2) = Yk(1, rd3(sel), ge(sel))) Then wari2 = 1
                     Next
@@ -187,17 +187,17 @@ Partial Public Class Form1
                     For z = 1 To 50
                         For wari = 1 To 100
                             If Lv <= 4 Then
-                                tb = CInt(Int(Rnd() * 2) * 2 + 1)
+                                tb = Int(Rnd() * 2) * 2 + 1
                             Else
-                                tb = CInt(Int(Rnd() * 2) * 2 + 2)
+                                tb = Int(Rnd() * 2) * 2 + 2
                             End If
                             fnd = 0
                             If Lv = 1 Then
-                                For lp = 1 To 3000 : rw = CInt(Int(Rnd() * gyosu(tb)) + 1)
+                                For lp = 1 To 3000 : rw = Int(Rnd() * gyosu(tb)) + 1
                                     If Yk(3, rw, tb).IndexOf("0") >= 0 Then fnd = 1 : Exit For
                                 Next
                             Else : fnd = 1
-                                rw = CInt(Int(Rnd() * gyosu(tb)) + 1)
+                                rw = Int(Rnd() * gyosu(tb)) + 1
                             End If
                             If fnd = 1 Then
                                 dup = 0
@@ -231,7 +231,7 @@ Partial Public Class Form1
                 Next
             Next
             '交換処理 答シャッフル
-            wari = CInt(Int(Rnd() * cs(z2)) + 1) : hd = 6 * (z2 - 1) + 1
+            wari = Int(Rnd() * cs(z2)) + 1 : hd = 6 * (z2 - 1) + 1
             ' Before this swap the correct name is always in the column's first slot. Swapping it
             ' with a random slot from 1 to cs hides it, and gxc is swapped alongside so the
             ' colours stay with their names.

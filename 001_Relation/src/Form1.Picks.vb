@@ -2,7 +2,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Shyoji3(ByVal n3)
-        Dim ln, i As Integer, s, ym, em As String
+        Dim ln, i As Integer, sen, ran, kak As String
         If snda = 1 Then Exit Sub
         ' Index 0 and nmsu are never taken as a pick here, so n3 must lie strictly between them.
         If n3 <= 0 Or n3 = nmsu Then Exit Sub
@@ -84,13 +84,13 @@ Partial Public Class Form1
             NmLabel(n3).BackColor = Color.LightCyan
         End If
         If ln = 3 Or ln = 4 Then
-            s = NmLabel(n3).Text.IndexOf("戦")
-            ym = NmLabel(n3).Text.IndexOf("乱")
-            em = NmLabel(n3).Text.IndexOf("革命")
-            Dim hp, st As String
-            hp = NmLabel(n3).Text.IndexOf("変")
-            st = NmLabel(n3).Text.IndexOf("事件")
-            If s >= 0 Or ym >= 0 Or em >= 0 Or hp >= 0 Or st >= 0 Then
+            sen = NmLabel(n3).Text.IndexOf("戦")
+            ran = NmLabel(n3).Text.IndexOf("乱")
+            kak = NmLabel(n3).Text.IndexOf("革命")
+            Dim hen, jik As String
+            hen = NmLabel(n3).Text.IndexOf("変")
+            jik = NmLabel(n3).Text.IndexOf("事件")
+            If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then
                 NmLabel(n3).BackColor = Color.PeachPuff
             Else
                 NmLabel(n3).BackColor = Color.Yellow

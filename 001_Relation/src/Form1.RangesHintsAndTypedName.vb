@@ -270,7 +270,7 @@ nochange:
         Dim kn, jt, Kt, K2, kr, oaru, Y As Integer
         Dim sn2, label, s, lp, nmby, sik, onak, KGT, same, chk, lv2, kaku, Kag, z, sy As Integer
         Dim nin As String
-        Dim Ts, tran, Kakm, Hen, Jik As String
+        Dim sen, ran, kak, hen, jik As String
 
         ' A blank or whitespace-only name is rejected here, because the TextChanged handler never
         ' disables Button1 again.
@@ -751,10 +751,10 @@ nochange:
 
                         End If
                         If jnmb(RRR, j) = 3 Or jnmb(RRR, j) = 4 Then
-                            Ts = NmLabel(j).Text.IndexOf("戦") : tran = NmLabel(j).Text.IndexOf("乱") : Kakm = NmLabel(j).Text.IndexOf("革命")
-                            Hen = NmLabel(j).Text.IndexOf("変") : Jik = NmLabel(j).Text.IndexOf("事件")
+                            sen = NmLabel(j).Text.IndexOf("戦") : ran = NmLabel(j).Text.IndexOf("乱") : kak = NmLabel(j).Text.IndexOf("革命")
+                            hen = NmLabel(j).Text.IndexOf("変") : jik = NmLabel(j).Text.IndexOf("事件")
 
-                            If Ts >= 0 Or tran >= 0 Or Kakm >= 0 Or Hen >= 0 Or Jik >= 0 Then
+                            If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then
                                 NmLabel(j).BackColor = Color.PeachPuff
                             Else
                                 NmLabel(j).BackColor = Color.Yellow
@@ -780,10 +780,10 @@ nochange:
                             NmLabel(j2).BackColor = Color.LightCyan
                         End If
                         If jnmb(RRR, j) = 3 Or jnmb(RRR, j) = 4 Then
-                            Ts = NmLabel(j2).Text.IndexOf("戦") : tran = NmLabel(j2).Text.IndexOf("乱") : Kakm = NmLabel(j2).Text.IndexOf("革命")
-                            Hen = NmLabel(j2).Text.IndexOf("変") : Jik = NmLabel(j2).Text.IndexOf("事件")
+                            sen = NmLabel(j2).Text.IndexOf("戦") : ran = NmLabel(j2).Text.IndexOf("乱") : kak = NmLabel(j2).Text.IndexOf("革命")
+                            hen = NmLabel(j2).Text.IndexOf("変") : jik = NmLabel(j2).Text.IndexOf("事件")
 
-                            If Ts >= 0 Or tran >= 0 Or Kakm >= 0 Or Hen >= 0 Or Jik >= 0 Then
+                            If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then
                                 NmLabel(j2).BackColor = Color.PeachPuff
                             Else
                                 NmLabel(j2).BackColor = Color.Yellow
@@ -804,10 +804,10 @@ nochange:
                             NmLabel(j2).BackColor = Color.LightCyan
                         End If
                         If jnmb(RRR, j) = 3 Or jnmb(RRR, j) = 4 Then
-                            Ts = NmLabel(j2).Text.IndexOf("戦") : tran = NmLabel(j2).Text.IndexOf("乱") : Kakm = NmLabel(j2).Text.IndexOf("革命")
-                            Hen = NmLabel(j2).Text.IndexOf("変") : Jik = NmLabel(j2).Text.IndexOf("事件")
+                            sen = NmLabel(j2).Text.IndexOf("戦") : ran = NmLabel(j2).Text.IndexOf("乱") : kak = NmLabel(j2).Text.IndexOf("革命")
+                            hen = NmLabel(j2).Text.IndexOf("変") : jik = NmLabel(j2).Text.IndexOf("事件")
 
-                            If Ts >= 0 Or tran >= 0 Or Kakm >= 0 Or Hen >= 0 Or Jik >= 0 Then
+                            If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then
                                 NmLabel(j2).BackColor = Color.PeachPuff
                             Else
                                 NmLabel(j2).BackColor = Color.Yellow

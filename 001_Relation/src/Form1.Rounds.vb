@@ -277,8 +277,8 @@ Partial Public Class Form1
                     ' otherwise.
                     If gxc(z2, ix) = 1 Or gxc(z2, ix) = 2 Then NmLabel(ix).BackColor = Color.LightCyan
                     If gxc(z2, ix) = 3 Or gxc(z2, ix) = 4 Then
-                        Dim s1 As String = NmLabel(ix).Text.IndexOf("戦") : Dim s2 As String = NmLabel(ix).Text.IndexOf("乱") : Dim s3 As String = NmLabel(ix).Text.IndexOf("革命") : Dim s4 As String = NmLabel(ix).Text.IndexOf("変") : Dim s5 As String = NmLabel(ix).Text.IndexOf("事件")
-                        If s1 >= 0 Or s2 >= 0 Or s3 >= 0 Or s4 >= 0 Or s5 >= 0 Then NmLabel(ix).BackColor = Color.PeachPuff Else NmLabel(ix).BackColor = Color.Yellow
+                        Dim sen As String = NmLabel(ix).Text.IndexOf("戦") : Dim ran As String = NmLabel(ix).Text.IndexOf("乱") : Dim kak As String = NmLabel(ix).Text.IndexOf("革命") : Dim hen As String = NmLabel(ix).Text.IndexOf("変") : Dim jik As String = NmLabel(ix).Text.IndexOf("事件")
+                        If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then NmLabel(ix).BackColor = Color.PeachPuff Else NmLabel(ix).BackColor = Color.Yellow
                     End If
                     If gxc(z2, ix) = 5 Then NmLabel(ix).BackColor = Color.GreenYellow
 
@@ -297,8 +297,8 @@ Partial Public Class Form1
                     NmLabel(sr).Text = ans(sr).Replace("'", "")
                     If gxc(z2, ix) = 1 Or gxc(z2, ix) = 2 Then NmLabel(sr).BackColor = Color.LightCyan
                     If gxc(z2, ix) = 3 Or gxc(z2, ix) = 4 Then
-                        Dim s1 As String = NmLabel(sr).Text.IndexOf("戦") : Dim s2 As String = NmLabel(sr).Text.IndexOf("乱") : Dim s3 As String = NmLabel(sr).Text.IndexOf("革命") : Dim s4 As String = NmLabel(sr).Text.IndexOf("変") : Dim s5 As String = NmLabel(sr).Text.IndexOf("事件")
-                        If s1 >= 0 Or s2 >= 0 Or s3 >= 0 Or s4 >= 0 Or s5 >= 0 Then NmLabel(sr).BackColor = Color.PeachPuff Else NmLabel(sr).BackColor = Color.Yellow
+                        Dim sen As String = NmLabel(sr).Text.IndexOf("戦") : Dim ran As String = NmLabel(sr).Text.IndexOf("乱") : Dim kak As String = NmLabel(sr).Text.IndexOf("革命") : Dim hen As String = NmLabel(sr).Text.IndexOf("変") : Dim jik As String = NmLabel(sr).Text.IndexOf("事件")
+                        If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then NmLabel(sr).BackColor = Color.PeachPuff Else NmLabel(sr).BackColor = Color.Yellow
                     End If
                     If gxc(z2, ix) = 5 Then NmLabel(sr).BackColor = Color.GreenYellow
 
@@ -310,8 +310,8 @@ Partial Public Class Form1
                     NmLabel(sr).Text = ans(sr).Replace("'", "")
                     If gxc(z2, ix) = 1 Or gxc(z2, ix) = 2 Then NmLabel(sr).BackColor = Color.LightCyan
                     If gxc(z2, ix) = 3 Or gxc(z2, ix) = 4 Then
-                        Dim s1 As String = NmLabel(sr).Text.IndexOf("戦") : Dim s2 As String = NmLabel(sr).Text.IndexOf("乱") : Dim s3 As String = NmLabel(sr).Text.IndexOf("革命") : Dim s4 As String = NmLabel(sr).Text.IndexOf("変") : Dim s5 As String = NmLabel(sr).Text.IndexOf("事件")
-                        If s1 >= 0 Or s2 >= 0 Or s3 >= 0 Or s4 >= 0 Or s5 >= 0 Then NmLabel(sr).BackColor = Color.PeachPuff Else NmLabel(sr).BackColor = Color.Yellow
+                        Dim sen As String = NmLabel(sr).Text.IndexOf("戦") : Dim ran As String = NmLabel(sr).Text.IndexOf("乱") : Dim kak As String = NmLabel(sr).Text.IndexOf("革命") : Dim hen As String = NmLabel(sr).Text.IndexOf("変") : Dim jik As String = NmLabel(sr).Text.IndexOf("事件")
+                        If sen >= 0 Or ran >= 0 Or kak >= 0 Or hen >= 0 Or jik >= 0 Then NmLabel(sr).BackColor = Color.PeachPuff Else NmLabel(sr).BackColor = Color.Yellow
                     End If
                     If gxc(z2, ix) = 5 Then NmLabel(sr).BackColor = Color.GreenYellow
 

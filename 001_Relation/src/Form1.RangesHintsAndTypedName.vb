@@ -261,7 +261,7 @@ nochange:
         Dim rkgn(5) As Integer
         Dim jn(200) As Integer
         Dim jg(200) As Integer
-        Dim Type(20) As String 'soko
+        Dim ans(20) As String 'soko
         Dim jr(5) As Integer
         Dim jnmb(5, 20) As Integer
         Dim LLL(3, 200) As String 'soko
@@ -374,7 +374,7 @@ nochange:
             For j = 0 To nmsu
                 NmLabel(j).Text = ""
                 NmLabel(j).AutoSize = True
-                Type(j) = ""
+                ans(j) = ""
             Next
             For k = 1 To 200
                 For j = 1 To 3
@@ -384,8 +384,8 @@ nochange:
             Next
             kn = Int(Rnd() * N2kazu) + 1
             i = 0
-            Type(0) = N2(kn)
-            SN(0) = Type(0)
+            ans(0) = N2(kn)
+            SN(0) = ans(0)
             nokori = 0
             For ii = 1 To 5
 
@@ -416,17 +416,17 @@ nochange:
                         i = 1
                     End If
                 End If
-                Type(1) = Yk(1, jn(kakn), jg(kakn))
+                ans(1) = Yk(1, jn(kakn), jg(kakn))
                 jnmb(1, 1) = jg(kakn) ' seikai no test
                 jr(1) = jn(kakn)
                 rkgn(1) = jg(kakn)
             End If
 
 
-            ' The chain fills fixed Type slots: 0 start, 1 first column, 7 second, 13 third, 19
+            ' The chain fills fixed ans slots: 0 start, 1 first column, 7 second, 13 third, 19
             ' end.
             If i = 0 Then 'same howen
-                SN(1) = Type(1)
+                SN(1) = ans(1)
                 nokori = 0
                 For jt = 1 To 5
                     For j = 1 To gyosu(jt)
@@ -448,7 +448,7 @@ nochange:
                 If nokori < 1 Then
                     i = 1
                 Else
-                    ' Up to 100 random draws to find a candidate not already in Type(0..18); if
+                    ' Up to 100 random draws to find a candidate not already in ans(0..18); if
                     ' every draw repeats, i stays 1 and the attempt fails.
                     For kr = 1 To 100
                         i = 1
@@ -458,13 +458,13 @@ nochange:
 
                         oaru = 0
                         For Y = 0 To 18
-                            If Type(Y) = Yk(1, jn(kakn), jg(kakn)) Then
+                            If ans(Y) = Yk(1, jn(kakn), jg(kakn)) Then
                                 oaru = 1
                             End If
                         Next
                         If oaru = 0 Then
 
-                            Type(7) = Yk(1, jn(kakn), jg(kakn))
+                            ans(7) = Yk(1, jn(kakn), jg(kakn))
                             jnmb(2, 1) = jg(kakn) ' seikai no test
 
                             jr(2) = jn(kakn)
@@ -484,7 +484,7 @@ nochange:
             'end same howen
             If i = 0 Then
                 'same taiou
-                SN(2) = Type(7)
+                SN(2) = ans(7)
                 nokori = 0
                 For jt = 1 To 5
                     For j = 1 To gyosu(jt)
@@ -514,13 +514,13 @@ nochange:
 
                         oaru = 0
                         For Y = 0 To 18
-                            If Type(Y) = Yk(1, jn(kakn), jg(kakn)) Then
+                            If ans(Y) = Yk(1, jn(kakn), jg(kakn)) Then
                                 oaru = 1
                             End If
                         Next
                         If oaru = 0 Then
 
-                            Type(13) = Yk(1, jn(kakn), jg(kakn))
+                            ans(13) = Yk(1, jn(kakn), jg(kakn))
                             jnmb(3, 1) = jg(kakn) ' seikai no test 'contact
                             jr(3) = jn(kakn)
                             rkgn(3) = jg(kakn)
@@ -539,12 +539,12 @@ nochange:
                 End If
             End If
             If i = 0 Then 'renrakusaki
-                SN(3) = Type(13)
+                SN(3) = ans(13)
 
                 ' With two columns the third link becomes the end point, so no further lookup is
                 ' done.
                 If kaisu = 2 Then
-                    Type(19) = SN(3)
+                    ans(19) = SN(3)
                 End If
                 If kaisu = 3 Then
                     nokori = 0
@@ -574,14 +574,14 @@ nochange:
                             kakn = Int(Rnd() * nokori) + 1
                             oaru = 0
                             For Y = 0 To 18
-                                If Type(Y) = Yk(1, jn(kakn), jg(kakn)) Then
+                                If ans(Y) = Yk(1, jn(kakn), jg(kakn)) Then
                                     oaru = 1
                                 End If
                             Next
                             If oaru = 0 Then
 
-                                Type(19) = Yk(1, jn(kakn), jg(kakn)) 'saigo no mondai
-                                SN(4) = Type(19)
+                                ans(19) = Yk(1, jn(kakn), jg(kakn)) 'saigo no mondai
+                                SN(4) = ans(19)
                                 i = 0
 
                                 Exit For
@@ -648,7 +648,7 @@ nochange:
                                 If onak = 1 Then  'onak1
                                     same = 0
                                     For jt = 0 To nmsu
-                                        If Type(jt) = Yk(1, nokori, sik) Then
+                                        If ans(jt) = Yk(1, nokori, sik) Then
                                             same = 1
                                         End If
                                     Next
@@ -665,11 +665,11 @@ nochange:
                                         chk = 0
                                         ' The year tolerance widens as lp grows. For example, lp=3
                                         ' accepts rows whose snen differs from the correct link's
-                                        ' by under 60 years. If nothing is accepted, Type(label)
+                                        ' by under 60 years. If nothing is accepted, ans(label)
                                         ' stays empty and that label stays hidden.
                                         lv2 = 20 * lp
                                         If Math.Abs(snen(jr(RRR), rkgn(RRR)) - snen(nokori, sik)) < lv2 Then
-                                            chk = 1 : Type(label) = Yk(1, nokori, sik) 'ok and set
+                                            chk = 1 : ans(label) = Yk(1, nokori, sik) 'ok and set
                                             jnmb(RRR, sn2) = sik
                                             Exit For
                                         End If
@@ -689,25 +689,25 @@ nochange:
                 ' may be slot 1 itself. jnmb is swapped too, so each colour stays with its name.
                 kaku = Int(Rnd() * nm(RRR)) + 1
                 label = 6 * (RRR - 1) + 1
-                nin = Type(label)
+                nin = ans(label)
                 Kag = jnmb(RRR, 1)
-                Type(label) = Type(6 * (RRR - 1) + kaku)
+                ans(label) = ans(6 * (RRR - 1) + kaku)
                 jnmb(RRR, 1) = jnmb(RRR, kaku) 'CH
-                Type(6 * (RRR - 1) + kaku) = nin
+                ans(6 * (RRR - 1) + kaku) = nin
                 jnmb(RRR, kaku) = Kag ' CH
             Next
             ' In two-column mode, slots 13–18 are cleared so the third chain item appears only as
             ' the end label.
             If kaisu = 2 Then
                 For z = 13 To 18
-                    Type(z) = ""
+                    ans(z) = ""
                 Next
             End If
 
             'zennotyuu
             For z = 0 To nmsu
-                If Type(z) <> "" Then
-                    NmLabel(z).Text = (Type(z).Replace("'", ""))
+                If ans(z) <> "" Then
+                    NmLabel(z).Text = (ans(z).Replace("'", ""))
                     ' The natural width is saved before capping so that Mmodosu can apply the same
                     ' cap again later.
                     mjwd(z) = NmLabel(z).Width
@@ -743,7 +743,7 @@ nochange:
                         Else
                             NmLabel(j).Left = 428
                         End If
-                        NmLabel(j).Text = (Type(j).Replace("'", ""))
+                        NmLabel(j).Text = (ans(j).Replace("'", ""))
                         ' Colour by category: 1–2 LightCyan, 5 GreenYellow, 3–4 PeachPuff when the
                         ' name contains any of the listed words, otherwise Yellow.
                         If jnmb(RRR, j) = 1 Or jnmb(RRR, j) = 2 Then
@@ -775,7 +775,7 @@ nochange:
                         Else
                             NmLabel(j2).Left = 548
                         End If
-                        NmLabel(j2).Text = (Type(j2).Replace("'", ""))
+                        NmLabel(j2).Text = (ans(j2).Replace("'", ""))
                         If jnmb(RRR, j) = 1 Or jnmb(RRR, j) = 2 Then
                             NmLabel(j2).BackColor = Color.LightCyan
                         End If
@@ -798,7 +798,7 @@ nochange:
                         j2 = j + 12
                         NmLabel(j2).Left = 578
 
-                        NmLabel(j2).Text = (Type(j2).Replace("'", ""))
+                        NmLabel(j2).Text = (ans(j2).Replace("'", ""))
 
                         If jnmb(RRR, j) = 1 Or jnmb(RRR, j) = 2 Then
                             NmLabel(j2).BackColor = Color.LightCyan

@@ -177,7 +177,7 @@ Partial Public Class Form1
         ' Assigning the Double from / to an Integer rounds half to even. A width of 75 gives 37.5,
         ' stored as 38, and 73 gives 36.5, stored as 36.
         Dim hdx As Integer = NmLabel(0).Width / 2
-        Dim tdx As Integer = NmLabel(19).Left + NmLabel(19).Width / 2 - PictureBox1.Left
+        Dim tdx As Integer = NmLabel(nmsu).Left + NmLabel(nmsu).Width / 2 - PictureBox1.Left
         If Hn(1) > 0 Then
             ' Label positions are turned into PictureBox coordinates by subtracting its Left and
             ' Top. Each line end sits 8 pixels below the label top, and the start and goal ends

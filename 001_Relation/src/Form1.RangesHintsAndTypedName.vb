@@ -730,7 +730,7 @@ nochange:
             ' Start and end labels go back to auto size after the width cap loop so they show
             ' their full text.
             NmLabel(0).AutoSize = True
-            NmLabel(19).AutoSize = True
+            NmLabel(nmsu).AutoSize = True
             stage = stage + 1
             j2 = 0
 

@@ -260,7 +260,7 @@ Partial Public Class Form1
         Next
 
         ' The start and end labels are never width-capped.
-        NmLabel(0).AutoSize = True : NmLabel(19).AutoSize = True
+        NmLabel(0).AutoSize = True : NmLabel(nmsu).AutoSize = True
 
         Dim sr As Integer = 0
 

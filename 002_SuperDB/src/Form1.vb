@@ -1,7 +1,3 @@
-Imports System.ComponentModel.CancelEventArgs
-Imports SuperDB.Form1
-Imports System.Data
-
 Public Class Form1
     ''' <summary>
     ''' retu and gyo are the column and row of the selected cell. gyo is -1 when edit events must be
@@ -695,9 +691,7 @@ Public Class Form1
     End Sub
     Private Sub Yomi()
 
-        Dim rown As String()
         Dim totsu As Integer = 0
-        Dim keycnt As Integer = 0
         Dim grid(21, 2001) As String
 
         ' Fields are packed into rows of 21 by count, not by line, so a line with more or fewer
@@ -1114,8 +1108,6 @@ Public Class Form1
         Dim rtn As DialogResult
 
         If gyo >= 0 Then
-
-            Dim tbl As DataTable = DataGridView1.DataSource
 
             rtn = MessageBox.Show("本当に削除しますか？元に戻せません。", "データ削除",
             MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)

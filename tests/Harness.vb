@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Xunit
-
 ' The forms share the working folder and the one UI thread, so the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

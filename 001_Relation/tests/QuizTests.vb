@@ -1,5 +1,3 @@
-Imports Relation
-
 Public Class QuizTests
     Implements IDisposable
 

@@ -1,5 +1,3 @@
-Imports SuperDB
-
 Public Class EditorTests
     Implements IDisposable
 

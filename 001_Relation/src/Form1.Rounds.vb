@@ -334,7 +334,7 @@ Partial Public Class Form1
         tkn = SN(0).Replace("'", "") : If tkn.Length >= 11 Then Startlbl.Text += Strings.Left(tkn, 10) + vbCrLf Else Startlbl.Text += tkn + vbCrLf '解答表示
         Startlbl.Text += "↕" + vbCrLf
         For z = 1 To kaisu
-            Startlbl.Text += "(" + "　　　　" + ")" + vbCrLf
+            Startlbl.Text += "(　　　　)" + vbCrLf
             Startlbl.Text += "↕" + vbCrLf
         Next
         If (kaisu = 2) Then

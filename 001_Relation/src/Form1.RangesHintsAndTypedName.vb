@@ -3,123 +3,27 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Each era item sets the year range hjmnen–owrnen and unchecks the other nine items by hand
+    ''' The era items 0-5 do what Centry6-9 below do: the clicked one sets its year range, checks
+    ''' itself alone and rebuilds with Make().
+    ''' </summary>
+    Private Sub Centry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry0.Click, Centry1.Click, Centry2.Click, Centry3.Click, Centry4.Click, Centry5.Click
+        Dim items() As ToolStripMenuItem = {Centry0, Centry1, Centry2, Centry3, Centry4, Centry5, Centry6, Centry7, Centry8, Centry9}
+        Dim hj() As Integer = {-10000, -10000, 801, 1001, 1201, 1401}
+        Dim ow() As Integer = {3000, 800, 1000, 1200, 1400, 1600}
+        If snd = 1 Then
+            My.Computer.Audio.Play("sound/cel.wav")
+        End If
+        For i = 0 To 9
+            If items(i) Is sender Then hjmnen = hj(i) : owrnen = ow(i)
+            items(i).Checked = (items(i) Is sender)
+        Next
+        Make()
+    End Sub
+
+    ''' <summary>
+    ''' Centry6-9 each set the year range hjmnen–owrnen and uncheck the other nine items by hand
     ''' before rebuilding with Make().
     ''' </summary>
-    Private Sub Centry0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry0.Click
-        If snd = 1 Then
-            My.Computer.Audio.Play("sound/cel.wav")
-        End If
-        hjmnen = -10000
-        owrnen = 3000
-        Centry0.Checked = True
-        Centry1.Checked = False
-        Centry2.Checked = False
-        Centry3.Checked = False
-        Centry4.Checked = False
-        Centry5.Checked = False
-        Centry6.Checked = False
-        Centry7.Checked = False
-        Centry8.Checked = False
-        Centry9.Checked = False
-        Make()
-    End Sub
-
-    Private Sub Centry1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry1.Click
-        If snd = 1 Then
-            My.Computer.Audio.Play("sound/cel.wav")
-        End If
-        hjmnen = -10000
-        owrnen = 800
-        Centry0.Checked = False
-        Centry1.Checked = True
-        Centry2.Checked = False
-        Centry3.Checked = False
-        Centry4.Checked = False
-        Centry5.Checked = False
-        Centry6.Checked = False
-        Centry7.Checked = False
-        Centry8.Checked = False
-        Centry9.Checked = False
-        Make()
-    End Sub
-
-    Private Sub Centry2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry2.Click
-        If snd = 1 Then
-            My.Computer.Audio.Play("sound/cel.wav")
-        End If
-        hjmnen = 801
-        owrnen = 1000
-        Centry0.Checked = False
-        Centry1.Checked = False
-        Centry2.Checked = True
-        Centry3.Checked = False
-        Centry4.Checked = False
-        Centry5.Checked = False
-        Centry6.Checked = False
-        Centry7.Checked = False
-        Centry8.Checked = False
-        Centry9.Checked = False
-        Make()
-    End Sub
-
-    Private Sub Centry3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry3.Click
-        If snd = 1 Then
-            My.Computer.Audio.Play("sound/cel.wav")
-        End If
-        hjmnen = 1001
-        owrnen = 1200
-        Centry0.Checked = False
-        Centry1.Checked = False
-        Centry2.Checked = False
-        Centry3.Checked = True
-        Centry4.Checked = False
-        Centry5.Checked = False
-        Centry6.Checked = False
-        Centry7.Checked = False
-        Centry8.Checked = False
-        Centry9.Checked = False
-        Make()
-    End Sub
-
-    Private Sub Centry4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry4.Click
-        If snd = 1 Then
-            My.Computer.Audio.Play("sound/cel.wav")
-        End If
-        hjmnen = 1201
-        owrnen = 1400
-        Centry0.Checked = False
-        Centry1.Checked = False
-        Centry2.Checked = False
-        Centry3.Checked = False
-        Centry4.Checked = True
-        Centry5.Checked = False
-        Centry6.Checked = False
-        Centry7.Checked = False
-        Centry8.Checked = False
-        Centry9.Checked = False
-        Make()
-    End Sub
-
-    Private Sub Centry5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry5.Click
-        If snd = 1 Then
-            My.Computer.Audio.Play("sound/cel.wav")
-        End If
-        hjmnen = 1401
-        owrnen = 1600
-        Centry0.Checked = False
-        Centry1.Checked = False
-        Centry2.Checked = False
-        Centry3.Checked = False
-        Centry4.Checked = False
-        Centry5.Checked = True
-        Centry6.Checked = False
-        Centry7.Checked = False
-        Centry8.Checked = False
-        Centry9.Checked = False
-        Make()
-    End Sub
-
     Private Sub Centry6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Centry6.Click
 
         If snd = 1 Then

@@ -250,7 +250,7 @@ Public Class QuizTests
         Dim lo = {-10000, -10000, 801, 1001, 1201, 1401, 1601, 1701, 1801, 1901}
         Dim hi = {3000, 800, 1000, 1200, 1400, 1600, 1700, 1800, 1900, 3000}
         For n = 0 To 9
-            Run(f, items(n).Name & "_Click", Nothing, Nothing)
+            items(n).PerformClick()
             Assert.Equal({items(n)}, items.Where(Function(m) m.Checked))
             Dim r = Find(f.SN(0))
             Assert.InRange(f.snen(r.j, r.t), lo(n), hi(n))
@@ -262,7 +262,7 @@ Public Class QuizTests
     Public Sub ARangeWithNoStartSaysTheDataIsTooFew()
         ' No world person or topic starts in the 9th or 10th century.
         Level(f.Level2w)
-        Assert.Contains("データが少ないので作成できません。", Answer(DialogResult.OK, Sub() Run(f, "Centry2_Click", Nothing, Nothing)))
+        Assert.Contains("データが少ないので作成できません。", Answer(DialogResult.OK, Sub() f.Centry2.PerformClick()))
         Assert.Equal("他の世紀にして下さい。", f.TextBox1.Text)
         Assert.False(f.Giveupbtn.Visible)
     End Sub
